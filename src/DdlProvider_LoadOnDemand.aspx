@@ -10,7 +10,9 @@
 <ContentTemplate>
 <ig:WebDataGrid ID="WDG_ThirdParty" runat="server" />
 <ig:DropDownProvider ID="DDL_Ledger_Type_Lkup_ID_DropDownProvider" runat="server" />
-<ig:DropDownProvider ID="DDL_LAST_NAME_DropDownProvider" runat="server" />
+<ig:DropDownProvider ID="DDL_LAST_NAME_DropDownProvider" runat="server">
+<EditorControl OnItemsRequested="DDL_LAST_NAME_DropDownProvider_ItemsRequested" OnPreRender="DDL_LAST_NAME_DropDownProvider_LoadOnDemand" />
+</ig:DropDownProvider>
 <div id="DIV_Paging_ThirdParty" runat="server"></div>
 <input type="hidden" id="HD_LedgerType" runat="server" />
 <input type="hidden" id="HD_SearchName" runat="server" />

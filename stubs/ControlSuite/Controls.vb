@@ -43,9 +43,11 @@ Namespace Infragistics.Web.UI.ListControls
         Public Property Value As String
     End Class
 
-    ' Renders a select named by its UniqueID.
+    ' Renders a select named by its UniqueID. A postback whose __EVENTTARGET is that name asks
+    ' for items: __EVENTARGUMENT becomes the Value of ItemsRequested.
     Public Class WebDropDown
         Inherits FlatDataBoundControl
+        Implements IPostBackEventHandler
 
         Public Property TextField As String
         Public Property ValueField As String
@@ -70,6 +72,10 @@ Namespace Infragistics.Web.UI.ListControls
             For Each row As DataRow In SourceTable().Rows
                 Items.Add(New DropDownItem(row(TextField).ToString(), row(ValueField).ToString()))
             Next
+        End Sub
+
+        Public Sub RaisePostBackEvent(eventArgument As String) Implements IPostBackEventHandler.RaisePostBackEvent
+            RaiseEvent ItemsRequested(Me, New DropDownItemsRequestedEventArgs With {.Value = eventArgument})
         End Sub
 
         Protected Overrides Sub Render(writer As HtmlTextWriter)
