@@ -37,8 +37,9 @@ Public Class DdlProvider_LoadOnDemand
         ' have no ledger type.
         Me.DDL_Ledger_Type_Lkup_ID_DropDownProvider.EditorControl.Items.Insert(0, New DropDownItem("", ""))
 
-        ' Builds a comma-separated list of the non-null IDs in HD_LedgerType; IDs 1, 2 and 5 give
-        ' "1,2,5".
+        ' Builds a comma-separated list of the non-null IDs in HD_LedgerType, anew on each request;
+        ' IDs 1, 2 and 5 give "1,2,5".
+        Me.HD_LedgerType.Value = ""
         For Each Dr As DataRow In DsDropDown.Tables(0).Rows
             If IsDBNull(Dr("ID")) = False Then
                 If Me.HD_LedgerType.Value = "" Then
@@ -49,8 +50,9 @@ Public Class DdlProvider_LoadOnDemand
             End If
         Next
 
-        DsGrid.ReadXml(Server.MapPath("dsCompany.xml"))
-        DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsGrid
+        Dim DsCompany As New DataSet
+        DsCompany.ReadXml(Server.MapPath("dsCompany.xml"))
+        DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsCompany
 
         Me.DDL_LAST_NAME_DropDownProvider.EditorControl.ValueField = "ID"
         Me.DDL_LAST_NAME_DropDownProvider.EditorControl.TextField = "LAST_NAME"

@@ -52,8 +52,9 @@ Public Class MultiColumnHeaders
         ' can be left empty.
         DropDownProvider1.EditorControl.Items.Insert(0, New DropDownItem("", ""))
         'Loads data for DropDown Column2 XML file and sets as dropdown source.
-        ds.ReadXml(Server.MapPath("dsCompany.xml"))
-        DropDownProvider2.EditorControl.DataSource = ds
+        Dim ds2 As New DataSet
+        ds2.ReadXml(Server.MapPath("dsCompany.xml"))
+        DropDownProvider2.EditorControl.DataSource = ds2
         DropDownProvider2.EditorControl.ValueField = "ID"
         DropDownProvider2.EditorControl.TextField = "LAST_NAME"
         DropDownProvider2.EditorControl.DataBind()

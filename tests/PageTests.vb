@@ -7,6 +7,7 @@ Imports Xunit
 Public Class PageTests
     Private Shared ReadOnly Client As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:8080/")}
     Private Shared ReadOnly Companies As String() = {"Jordan Sample Holder", "Mill Supply", "O'Neil Freight", "Admiral Foods", "Smithson Tools"}
+    Private Shared ReadOnly CompanyOptions As String() = {"=", "46196=Jordan Sample Holder", "46201=Mill Supply", "46202=O'Neil Freight", "46203=Admiral Foods", "46204=Smithson Tools"}
 
     Private Shared Function GetPage(page As String) As String
         Dim response = Client.GetAsync(page).Result
@@ -61,7 +62,7 @@ Public Class PageTests
         Dim html = GetPage("MultiColumnHeaders.aspx")
         Assert.Equal({"Smith", "Baker", "Carter"}, GridNames(html))
         Assert.Equal({"=", "1=Vendor", "2=Customer", "5=Employee"}, Options(html, "DropDownProvider1$ctl00"))
-        Assert.Equal({"=", "1=Smith", "2=Baker", "3=Carter", "46196=Jordan Sample Holder", "46201=Mill Supply", "46202=O'Neil Freight", "46203=Admiral Foods", "46204=Smithson Tools"}, Options(html, "DropDownProvider2$ctl00"))
+        Assert.Equal(CompanyOptions, Options(html, "DropDownProvider2$ctl00"))
     End Sub
 
     <Fact>
@@ -95,15 +96,17 @@ Public Class PageTests
         Dim html = PostBack("DdlProvider_LoadOnDemand.aspx", "DDL_LAST_NAME_DropDownProvider$ctl00", "INIT$$#$$2$$#$$Smi")
         Assert.Equal("2", Hidden(html, "HD_LedgerType"))
         Assert.Equal("Smi", Hidden(html, "HD_SearchName"))
-        Assert.Equal({"=", "46196=Jordan Sample Holder", "46201=Mill Supply", "46202=O'Neil Freight", "46203=Admiral Foods", "46204=Smithson Tools"}, Options(html, "DDL_LAST_NAME_DropDownProvider$ctl00"))
+        Assert.Equal(CompanyOptions, Options(html, "DDL_LAST_NAME_DropDownProvider$ctl00"))
     End Sub
 
     <Theory>
     <InlineData("init$$#$$2$$#$$Smi", "2", "Smi")>
     <InlineData("X$$#$$2$$#$$Smi", "1,2,5", "")>
+    <InlineData("INIT$$#$$$$#$$", "", "")>
     Public Sub DdlProviderMarkerIgnoresCaseAndNoOtherSetsTheFields(value As String, ledgerType As String, searchName As String)
         Dim html = PostBack("DdlProvider_LoadOnDemand.aspx", "DDL_LAST_NAME_DropDownProvider$ctl00", value, ("HD_LedgerType", ""))
         Assert.Equal(ledgerType, Hidden(html, "HD_LedgerType"))
         Assert.Equal(searchName, Hidden(html, "HD_SearchName"))
+        Assert.Equal(CompanyOptions, Options(html, "DDL_LAST_NAME_DropDownProvider$ctl00"))
     End Sub
 End Class
