@@ -6,7 +6,6 @@ Imports Xunit
 ' Asks the pages served by ./start, as a browser would.
 Public Class PageTests
     Private Shared ReadOnly Client As New HttpClient With {.BaseAddress = New Uri("http://127.0.0.1:8080/")}
-    Private Shared ReadOnly Companies As String() = {"Jordan Sample Holder", "Mill Supply", "O'Neil Freight", "Admiral Foods", "Smithson Tools"}
     Private Shared ReadOnly CompanyOptions As String() = {"=", "46196=Jordan Sample Holder", "46201=Mill Supply", "46202=O'Neil Freight", "46203=Admiral Foods", "46204=Smithson Tools"}
 
     Private Shared Function GetPage(page As String) As String
@@ -52,9 +51,7 @@ Public Class PageTests
         Assert.Equal({"Smith", "Baker", "Carter"}, GridNames(html))
         Assert.Equal({"=", "1=Vendor", "2=Customer", "5=Employee"}, Options(html, "DDL_Ledger_Type_Lkup_ID_DropDownProvider$ctl00"))
         Assert.Equal("1,2,5", Hidden(html, "HD_LedgerType"))
-        Dim companyList = Options(html, "DDL_LAST_NAME_DropDownProvider$ctl00")
-        Assert.Equal("=", companyList(0))
-        Assert.All(Companies, Sub(company) Assert.Contains(companyList, Function(item) item.EndsWith("=" & company)))
+        Assert.Equal(CompanyOptions, Options(html, "DDL_LAST_NAME_DropDownProvider$ctl00"))
     End Sub
 
     <Fact>
