@@ -63,12 +63,12 @@ Public Class DdlProvider_LoadOnDemand
 
     Protected Sub DDL_LAST_NAME_DropDownProvider_LoadOnDemand(sender As Object, e As System.EventArgs)
 
-        Dim DsGrid As New DataSet
+        Dim DsCompany As New DataSet
 
         ' Company names are only rebound once HD_LedgerType holds a value.
         If Me.HD_LedgerType.Value <> "" Then
-            DsGrid.ReadXml(Server.MapPath("dsCompany.xml"))
-            DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsGrid
+            DsCompany.ReadXml(Server.MapPath("dsCompany.xml"))
+            DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsCompany
 
             Me.DDL_LAST_NAME_DropDownProvider.EditorControl.ValueField = "ID"
             Me.DDL_LAST_NAME_DropDownProvider.EditorControl.TextField = "LAST_NAME"
