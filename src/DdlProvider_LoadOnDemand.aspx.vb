@@ -28,7 +28,7 @@ Public Class DdlProvider_LoadOnDemand
         DsDropDown.ReadXml(Server.MapPath("dsType.xml"))
 
         'Map the DropDown data to a correct column in row collection
-        DirectCast(Me.DDL_Ledger_Type_Lkup_ID_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsDropDown
+        Me.DDL_Ledger_Type_Lkup_ID_DropDownProvider.EditorControl.DataSource = DsDropDown
 
         Me.DDL_Ledger_Type_Lkup_ID_DropDownProvider.EditorControl.ValueField = "ID"
         Me.DDL_Ledger_Type_Lkup_ID_DropDownProvider.EditorControl.TextField = "DESCRIPTION"
@@ -52,7 +52,7 @@ Public Class DdlProvider_LoadOnDemand
 
         Dim DsCompany As New DataSet
         DsCompany.ReadXml(Server.MapPath("dsCompany.xml"))
-        DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsCompany
+        Me.DDL_LAST_NAME_DropDownProvider.EditorControl.DataSource = DsCompany
 
         Me.DDL_LAST_NAME_DropDownProvider.EditorControl.ValueField = "ID"
         Me.DDL_LAST_NAME_DropDownProvider.EditorControl.TextField = "LAST_NAME"
@@ -68,7 +68,7 @@ Public Class DdlProvider_LoadOnDemand
         ' Company names are only rebound once HD_LedgerType holds a value.
         If Me.HD_LedgerType.Value <> "" Then
             DsCompany.ReadXml(Server.MapPath("dsCompany.xml"))
-            DirectCast(Me.DDL_LAST_NAME_DropDownProvider.EditorControl, FlatDataBoundControl).DataSource = DsCompany
+            Me.DDL_LAST_NAME_DropDownProvider.EditorControl.DataSource = DsCompany
 
             Me.DDL_LAST_NAME_DropDownProvider.EditorControl.ValueField = "ID"
             Me.DDL_LAST_NAME_DropDownProvider.EditorControl.TextField = "LAST_NAME"
@@ -88,7 +88,7 @@ Public Class DdlProvider_LoadOnDemand
 
         If sRowID.Length > 0 Then
             ' The marker match ignores case, so "init" also counts.
-            If sRowID(0).ToString.ToUpper = "INIT" Then
+            If sRowID(0).ToUpper = "INIT" Then
                 Me.HD_LedgerType.Value = sRowID(1)
                 Me.HD_SearchName.Value = sRowID(2)
             End If

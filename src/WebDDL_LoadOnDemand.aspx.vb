@@ -74,7 +74,7 @@ Public Class WebDDL_LoadOnDemand
         DR("LAST_NAME") = ""
         DTCompany.Rows.InsertAt(DR, 0)
 
-        DirectCast(Me.wcType, FlatDataBoundControl).DataSource = DTCompany
+        Me.wcType.DataSource = DTCompany
         Me.wcType.TextField = "LAST_NAME"
         Me.wcType.ValueField = "ID"
         Me.wcType.DataBind()
